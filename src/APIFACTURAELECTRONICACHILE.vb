@@ -18,7 +18,7 @@ Imports System.Xml.Serialization
 ''' </summary>
 <System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3752.0"),  _
- System.Xml.Serialization.XmlIncludeAttribute(GetType(System.Array)),  _
+ System.Xml.Serialization.XmlIncludeAttribute(GetType(Array)),  _
  System.Web.Services.WebServiceBindingAttribute(Name:="API FACTURA ELECTRONICA CHILEBinding", [Namespace]:="http://www.evreria.cl"),  _
  System.ComponentModel.DesignerCategoryAttribute("code")>  _
 Public Class APIFACTURAELECTRONICACHILE
