@@ -89,9 +89,11 @@ Public Class OperacionesTests
     End Sub
 
     <Fact>
-    Public Sub ConsultaFoliosCuentaLosFoliosSinUsar()
+    Public Sub ConsultaFoliosCuentaLosFoliosSinUsarUnaVezAunqueElCafSeCargueDeNuevo()
         Me.Emitir(33)
+        Me.cliente.CargaFolio(Caf(33, 5, 9), AMBIENTE, Me.token)
         Dim respuesta = Me.cliente.ConsultaFolios("33", AMBIENTE, Me.token)
+        Assert.Single(respuesta.Any)
         Assert.Equal({"5", "9", "4"}, {Campo(respuesta, "DESDE"), Campo(respuesta, "HASTA"), Campo(respuesta, "DISPONIBLES")})
     End Sub
 

@@ -17,7 +17,8 @@ Public Class Servicio
 
     Private Shared ReadOnly EVENTOS() As String = {"ACD", "RCD", "ERM", "RFP", "RFT"}
 
-    Private ReadOnly listener As New HttpListener()
+    ''' <summary>A client that leaves before its answer is written does not stop the service.</summary>
+    Private ReadOnly listener As New HttpListener() With {.IgnoreWriteExceptions = True}
 
     Private ReadOnly claves As New Dictionary(Of String, String)()
 
@@ -121,7 +122,8 @@ Public Class Servicio
                 Dim rng = Elemento(da, "RNG")
                 Dim rango As New Rango With {.Ambiente = p("AMBIENTE"), .Rut = Campo(da, "RE"), .Tipo = Integer.Parse(Campo(da, "TD")), .Desde = Integer.Parse(Campo(rng, "D")), .Hasta = Integer.Parse(Campo(rng, "H"))}
                 If rango.Rut <> cuenta Then Throw New Exception("El CAF es de " & rango.Rut & ", no de " & cuenta)
-                Me.rangos.Add(rango)
+                ' A CAF loaded again is already kept.
+                If Not Me.RangosDe(rango.Ambiente, rango.Rut, rango.Tipo).Any(Function(r) r.Desde = rango.Desde) Then Me.rangos.Add(rango)
                 Return {Item("TIPODTE", rango.Tipo, "DESDE", rango.Desde, "HASTA", rango.Hasta)}
             Case "ConsultaFolios"
                 Return From r In Me.RangosDe(p("AMBIENTE"), cuenta, Integer.Parse(p("TIPODTE")))
