@@ -569,7 +569,7 @@ Public Class APIFACTURAELECTRONICACHILE
     End Sub
     
     ''' <summary>
-    ''' This is the one operation that takes AMBIENTE first. The array below follows that order,
+    ''' Takes AMBIENTE first, as ConsultaCasillaRecepcion does. The array below follows that order,
     ''' and reordering either list without the other would send values under the wrong parts.
     ''' </summary>
     <System.Web.Services.Protocols.SoapRpcMethodAttribute("http://www.evreria.cl/ws/WebService.php/ProcesaEventoRecepcion", RequestNamespace:="http://www.evreria.cl", ResponseNamespace:="http://www.evreria.cl", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
